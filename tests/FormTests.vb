@@ -1,0 +1,122 @@
+Imports System.IO
+Imports System.IO.Ports
+Imports System.Threading
+Imports Connecteur_LEAP
+
+' Form1 is driven through its default instance (My.Forms), which its Leap listener writes to.
+Public Class FormTests
+    Private Shared ReadOnly Stubs As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/")
+
+    ' Shows a new default instance of Form1, its Leap sensor fed these frames (none: no sensor).
+    Private Shared Function Show(Optional frames As String = Nothing) As Form1
+        Connecteur_LEAP.My.MyProject.Forms.Form1 = Nothing
+        Dim file As String = Nothing
+        If frames IsNot Nothing Then
+            file = Path.GetTempFileName()
+            IO.File.WriteAllText(file, frames)
+        End If
+        Environment.SetEnvironmentVariable("LEAP_FRAMES", file)
+        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Dim form = Connecteur_LEAP.My.MyProject.Forms.Form1
+        form.Show()
+        Return form
+    End Function
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+        Dim watch = Stopwatch.StartNew()
+        While Not condition() AndAlso watch.ElapsedMilliseconds < 10000
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+        Assert.True(condition())
+    End Sub
+
+    ' Starts the Arduino stand-in at a port of its own, shows a hand, and presses Connecter.
+    Private Shared Function Connect(form As Form1, port As String) As Process
+        Dim arduino = Process.Start(New ProcessStartInfo("sh", Stubs & "arduino.sh " & port) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        WaitFor(Function() File.Exists(port) AndAlso form.Label1.Text = "Déconnecté")
+        form.RichTextBox3.Text = port
+        form.Button2.PerformClick()
+        Return arduino
+    End Function
+
+    <Fact>
+    Public Sub ListsPortsAndInitialisesWithoutSensor()
+        Dim form = Show()
+        Dim ports = SerialPort.GetPortNames()
+        Assert.Equal({"Ports disponibles :"}.Concat(ports), form.RichTextBox2.Lines)
+        Assert.Equal(If(ports.LastOrDefault(), ""), form.RichTextBox3.Text)
+        Assert.Equal("Initialisation", form.Label1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ShowsSensorConnectAndDisconnect()
+        Dim form = Show("100000" & vbLf)
+        Dim seen As New List(Of String)
+        AddHandler form.Label1.TextChanged, Sub() seen.Add(form.Label1.Text)
+        WaitFor(Function() seen.Contains("Déconnecté"))
+        Assert.Equal({"Placer votre main au dessus du capteur pour commencer.", "Détection en cours...", "Déconnecté"}, seen)
+    End Sub
+
+    <Fact>
+    Public Sub FollowsHandAtMostEvery40msWithOffsets()
+        Dim form = Show("100000 10 150 -50" & vbLf & "120000 99 99 99" & vbLf & "200000" & vbLf & "300000" & vbLf & "400000 10 150 -50" & vbLf)
+        Dim depths As New List(Of String)
+        AddHandler form.ypos.TextChanged, Sub() depths.Add(form.ypos.Text)
+        WaitFor(Function() form.ypos.Text = "250")
+        Assert.Equal({"-10", "250", "50"}, {form.xpos.Text, form.ypos.Text, form.zpos.Text})
+        Assert.True(form.GroupBox3.Visible)
+        form.TextBox1.Text = "-100"
+        WaitFor(Function() form.Label1.Text = "Déconnecté")
+        Assert.Equal({"250", "150"}, depths)
+        Assert.Equal({"-10", "50"}, {form.xpos.Text, form.zpos.Text})
+    End Sub
+
+    <Fact>
+    Public Sub ConnecterSendsFramesToArduino()
+        Dim form = Show("100000 10 150 -50" & vbLf)
+        Using arduino = Connect(form, "/dev/ttyUSB91")
+            Assert.False(form.Button2.Enabled)
+            Dim line = arduino.StandardOutput.ReadLineAsync()
+            WaitFor(Function() line.IsCompleted)
+            Assert.Equal("x250z050", line.Result)
+            Assert.Equal("x250z050", form.Label5.Text)
+            arduino.Kill()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FramePadsDepthAndBoundsHeight()
+        Dim form = Show("100000 10 150 -50" & vbLf)
+        Using arduino = Connect(form, "/dev/ttyUSB92")
+            For Each rule In {({"-7", "-5", "x007z000"}), ({"45", "250", "x045z110"}), ({"1234", "250", "x1234z110"})}
+                form.ypos.Text = rule(0)
+                form.zpos.Text = rule(1)
+                WaitFor(Function() form.Label5.Text = rule(2))
+            Next
+            arduino.Kill()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EmptyPortBoxKeepsDefaultName()
+        Using form As New Form1()
+            Assert.Equal("COM1", form.SetPortName("COM1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProgramStartsAndEndsWhenClosed()
+        Connecteur_LEAP.My.MyProject.Forms.Form1 = Nothing
+        Dim windows = Process.Start("openbox")
+        Dim program = Process.Start("mono", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ConnecteurLEAP.exe"))
+        WaitFor(Function()
+                    Dim close = Process.Start("wmctrl", "-c ""Connecteur LEAP / Arduino""")
+                    close.WaitForExit()
+                    Return close.ExitCode = 0
+                End Function)
+        WaitFor(Function() program.HasExited)
+        Assert.Equal(0, program.ExitCode)
+        windows.Kill()
+    End Sub
+End Class
