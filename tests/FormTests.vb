@@ -81,7 +81,7 @@ Public Class FormTests
             WaitFor(Function() line.IsCompleted)
             Assert.Equal("x250z050", line.Result)
             Assert.Equal("x250z050", form.Label5.Text)
-            arduino.Kill()
+            Process.Start("kill", arduino.Id.ToString()).WaitForExit()
         End Using
     End Sub
 
@@ -94,7 +94,7 @@ Public Class FormTests
                 form.zpos.Text = rule(1)
                 WaitFor(Function() form.Label5.Text = rule(2))
             Next
-            arduino.Kill()
+            Process.Start("kill", arduino.Id.ToString()).WaitForExit()
         End Using
     End Sub
 
