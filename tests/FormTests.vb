@@ -10,12 +10,12 @@ Public Class FormTests
     ' Shows a new default instance of Form1, its Leap sensor fed these frames (none: no sensor).
     Private Shared Function Show(Optional frames As String = Nothing) As Form1
         Connecteur_LEAP.My.MyProject.Forms.Form1 = Nothing
-        Dim file As String = Nothing
+        Dim framesFile As String = Nothing
         If frames IsNot Nothing Then
-            file = Path.GetTempFileName()
-            IO.File.WriteAllText(file, frames)
+            framesFile = Path.GetTempFileName()
+            File.WriteAllText(framesFile, frames)
         End If
-        Environment.SetEnvironmentVariable("LEAP_FRAMES", file)
+        Environment.SetEnvironmentVariable("LEAP_FRAMES", framesFile)
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim form = Connecteur_LEAP.My.MyProject.Forms.Form1
         form.Show()
@@ -31,7 +31,7 @@ Public Class FormTests
         Assert.True(condition())
     End Sub
 
-    ' Starts the Arduino stand-in at a port of its own, shows a hand, and presses Connecter.
+    ' Starts the Arduino stand-in at a port of its own and, once the form's frames are played, presses Connecter.
     Private Shared Function Connect(form As Form1, port As String) As Process
         Dim arduino = Process.Start(New ProcessStartInfo("sh", Stubs & "arduino.sh " & port) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         WaitFor(Function() File.Exists(port) AndAlso form.Label1.Text = "Déconnecté")
