@@ -31,14 +31,20 @@ Public Class FormTests
         Assert.True(condition())
     End Sub
 
-    ' Starts the Arduino stand-in at a port of its own and, once the form's frames are played, presses Connecter.
-    Private Shared Function Connect(form As Form1, port As String) As Process
-        Dim arduino = Process.Start(New ProcessStartInfo("sh", Stubs & "arduino.sh " & port) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        WaitFor(Function() File.Exists(port) AndAlso form.Label1.Text = "Déconnecté")
-        form.RichTextBox3.Text = port
-        form.Button2.PerformClick()
-        Return arduino
-    End Function
+    ' Starts the Arduino stand-in at a port of its own and, once the form's frames are played, presses
+    ' Connecter; then runs the test's body and ends the stand-in (SIGTERM, so that its /dev link goes).
+    Private Shared Sub Connect(form As Form1, port As String, body As Action(Of Process))
+        Using arduino = Process.Start(New ProcessStartInfo("sh", Stubs & "arduino.sh " & port) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Try
+                WaitFor(Function() File.Exists(port) AndAlso form.Label1.Text = "Déconnecté")
+                form.RichTextBox3.Text = port
+                form.Button2.PerformClick()
+                body(arduino)
+            Finally
+                Process.Start("kill", arduino.Id.ToString()).WaitForExit()
+            End Try
+        End Using
+    End Sub
 
     <Fact>
     Public Sub ListsPortsAndInitialisesWithoutSensor()
@@ -75,27 +81,27 @@ Public Class FormTests
     <Fact>
     Public Sub ConnecterSendsFramesToArduino()
         Dim form = Show("100000 10 150 -50" & vbLf)
-        Using arduino = Connect(form, "/dev/ttyUSB91")
-            Assert.False(form.Button2.Enabled)
-            Dim line = arduino.StandardOutput.ReadLineAsync()
-            WaitFor(Function() line.IsCompleted)
-            Assert.Equal("x250z050", line.Result)
-            Assert.Equal("x250z050", form.Label5.Text)
-            Process.Start("kill", arduino.Id.ToString()).WaitForExit()
-        End Using
+        Connect(form, "/dev/ttyUSB91",
+                Sub(arduino)
+                    Assert.False(form.Button2.Enabled)
+                    Dim line = arduino.StandardOutput.ReadLineAsync()
+                    WaitFor(Function() line.IsCompleted)
+                    Assert.Equal("x250z050", line.Result)
+                    Assert.Equal("x250z050", form.Label5.Text)
+                End Sub)
     End Sub
 
     <Fact>
     Public Sub FramePadsDepthAndBoundsHeight()
         Dim form = Show("100000 10 150 -50" & vbLf)
-        Using arduino = Connect(form, "/dev/ttyUSB92")
-            For Each rule In {({"-7", "-5", "x007z000"}), ({"45", "250", "x045z110"}), ({"1234", "250", "x1234z110"})}
-                form.ypos.Text = rule(0)
-                form.zpos.Text = rule(1)
-                WaitFor(Function() form.Label5.Text = rule(2))
-            Next
-            Process.Start("kill", arduino.Id.ToString()).WaitForExit()
-        End Using
+        Connect(form, "/dev/ttyUSB92",
+                Sub(arduino)
+                    For Each rule In {({"-7", "-5", "x007z000"}), ({"45", "250", "x045z110"}), ({"1234", "250", "x1234z110"})}
+                        form.ypos.Text = rule(0)
+                        form.zpos.Text = rule(1)
+                        WaitFor(Function() form.Label5.Text = rule(2))
+                    Next
+                End Sub)
     End Sub
 
     <Fact>
