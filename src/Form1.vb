@@ -95,7 +95,7 @@ Public Class Form1
 
     Dim Scrutation As Boolean
     Dim cntrl As New Leap.Controller
-    Dim listener As New LeapListener
+    Dim listener As New LeapListener With {.Form1 = Me}
     Dim _continue As Boolean
 
     Dim _serialPort As SerialPort
@@ -160,6 +160,9 @@ Public Class LeapListener
     Public zpos As Integer
     Public rollpos As Integer
     Public OuverturePos As Boolean
+    ' The form that shows the hand. The sensor calls from its own thread, where Form1 alone would
+    ' name another default instance, so each call is made again on this form's thread.
+    Public Form1 As Form1
 
     Private currentTime As Long
     Private previousTime As Long
@@ -167,20 +170,24 @@ Public Class LeapListener
 
 
     Public Overrides Sub OnInit(ByVal cntrlr As Controller)
+        If Form1.InvokeRequired Then Form1.Invoke(Sub() OnInit(cntrlr)) : Return
 
         Form1.Label1.Text = "Initialisation"
     End Sub
 
     Public Overrides Sub OnConnect(ByVal cntrlr As Controller)
+        If Form1.InvokeRequired Then Form1.Invoke(Sub() OnConnect(cntrlr)) : Return
         Form1.Label1.Text = "Placer votre main au dessus du capteur pour commencer."
     End Sub
 
     Public Overrides Sub OnDisconnect(ByVal cntrlr As Controller)
+        If Form1.InvokeRequired Then Form1.Invoke(Sub() OnDisconnect(cntrlr)) : Return
 
         Form1.Label1.Text = "Déconnecté"
     End Sub
 
     Public Overrides Sub OnFrame(ByVal cntrlr As Controller)
+        If Form1.InvokeRequired Then Form1.Invoke(Sub() OnFrame(cntrlr)) : Return
 
         Form1.Label1.Text = "Détection en cours..."
         Form1.GroupBox3.Visible = True

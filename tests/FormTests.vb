@@ -3,12 +3,14 @@ Imports System.IO.Ports
 Imports System.Threading
 Imports Connecteur_LEAP
 
-' Form1 is driven through its default instance (My.Forms), which its Leap listener writes to.
+' Form1 is driven through its default instance (My.Forms), as the program starts it; its Leap
+' sensor calls the listener from a thread of its own.
 Public Class FormTests
     Private Shared ReadOnly Stubs As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/")
 
-    ' Shows a new default instance of Form1, its Leap sensor fed these frames (none: no sensor).
-    Private Shared Function Show(Optional frames As String = Nothing) As Form1
+    ' Shows a new default instance of Form1, its Leap sensor fed these frames (none: no sensor),
+    ' after handing it to watch.
+    Private Shared Function Show(Optional frames As String = Nothing, Optional watch As Action(Of Form1) = Nothing) As Form1
         Connecteur_LEAP.My.MyProject.Forms.Form1 = Nothing
         Dim framesFile As String = Nothing
         If frames IsNot Nothing Then
@@ -18,6 +20,7 @@ Public Class FormTests
         Environment.SetEnvironmentVariable("LEAP_FRAMES", framesFile)
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim form = Connecteur_LEAP.My.MyProject.Forms.Form1
+        watch?.Invoke(form)
         form.Show()
         Return form
     End Function
@@ -52,23 +55,22 @@ Public Class FormTests
         Dim ports = SerialPort.GetPortNames()
         Assert.Equal({"Ports disponibles :"}.Concat(ports), form.RichTextBox2.Lines)
         Assert.Equal(If(ports.LastOrDefault(), ""), form.RichTextBox3.Text)
-        Assert.Equal("Initialisation", form.Label1.Text)
+        WaitFor(Function() form.Label1.Text = "Initialisation")
     End Sub
 
     <Fact>
     Public Sub ShowsSensorConnectAndDisconnect()
-        Dim form = Show("100000" & vbLf)
         Dim seen As New List(Of String)
-        AddHandler form.Label1.TextChanged, Sub() seen.Add(form.Label1.Text)
+        Show("100000" & vbLf, Sub(form) AddHandler form.Label1.TextChanged, Sub() seen.Add(form.Label1.Text))
         WaitFor(Function() seen.Contains("Déconnecté"))
-        Assert.Equal({"Placer votre main au dessus du capteur pour commencer.", "Détection en cours...", "Déconnecté"}, seen)
+        Assert.Equal({"Initialisation", "Placer votre main au dessus du capteur pour commencer.", "Détection en cours...", "Déconnecté"}, seen)
     End Sub
 
     <Fact>
     Public Sub FollowsHandAtMostEvery40msWithOffsets()
-        Dim form = Show("100000 10 150 -50" & vbLf & "120000 99 99 99" & vbLf & "200000" & vbLf & "300000" & vbLf & "400000 10 150 -50" & vbLf)
         Dim depths As New List(Of String)
-        AddHandler form.ypos.TextChanged, Sub() depths.Add(form.ypos.Text)
+        Dim form = Show("100000 10 150 -50" & vbLf & "120000 99 99 99" & vbLf & "200000" & vbLf & "300000" & vbLf & "400000 10 150 -50" & vbLf,
+                        Sub(shown) AddHandler shown.ypos.TextChanged, Sub() depths.Add(shown.ypos.Text))
         WaitFor(Function() form.ypos.Text = "250")
         Assert.Equal({"-10", "250", "50"}, {form.xpos.Text, form.ypos.Text, form.zpos.Text})
         Assert.True(form.GroupBox3.Visible)

@@ -19,26 +19,22 @@ Namespace Leap
 
         Public ReadOnly Property LocatedScreens As New ScreenList From {New Screen()}
 
-        ' Calls the listener on the thread that added it, which may write to its controls.
+        ' Calls the listener on a thread of its own, as the sensor does.
         Public Sub AddListener(listener As Listener)
-            Dim context = If(SynchronizationContext.Current, New SynchronizationContext())
-            listener.OnInit(Me)
             Dim path = Environment.GetEnvironmentVariable("LEAP_FRAMES")
-            If String.IsNullOrEmpty(path) Then Return
-            Dim frames = Leap.Frame.Read(path)
             playing = True
-            context.Post(Sub() listener.OnConnect(Me), Nothing)
             Dim player As New Thread(
                 Sub()
-                    For Each played In frames
+                    listener.OnInit(Me)
+                    If String.IsNullOrEmpty(path) Then Return
+                    listener.OnConnect(Me)
+                    For Each played In Leap.Frame.Read(path)
                         Thread.Sleep(50)
                         If Not playing Then Return
-                        context.Post(Sub()
-                                         current = played
-                                         listener.OnFrame(Me)
-                                     End Sub, Nothing)
+                        current = played
+                        listener.OnFrame(Me)
                     Next
-                    context.Post(Sub() listener.OnDisconnect(Me), Nothing)
+                    listener.OnDisconnect(Me)
                 End Sub)
             player.IsBackground = True
             player.Start()
