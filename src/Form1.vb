@@ -34,8 +34,15 @@ Public Class Form1
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Button2.Enabled = False
         ' The port must be open before the timer starts, because Tick writes to it. The button is
-        ' disabled so the port is opened only once.
-        Main()
+        ' disabled so the port is opened only once; if it cannot be opened, the error is shown and
+        ' the button is enabled again, to retry.
+        Try
+            Main()
+        Catch ex As Exception
+            Label5.Text = ex.Message
+            Button2.Enabled = True
+            Return
+        End Try
         Timer1.Start()
     End Sub
 
@@ -145,7 +152,16 @@ Public Class Form1
         ' Example frame: "x045z110". WriteLine adds the port's NewLine after it.
         Label5.Text = "x" & phrase & "z" & phrase2
 
-        _serialPort.WriteLine("x" & phrase & "z" & phrase2)
+        ' If the board is gone or does not answer, sending stops, the error is shown and the port is
+        ' closed, so that Connecter can open it again.
+        Try
+            _serialPort.WriteLine("x" & phrase & "z" & phrase2)
+        Catch ex As Exception
+            Timer1.Stop()
+            Label5.Text = ex.Message
+            Button2.Enabled = True
+            _serialPort.Close()
+        End Try
 
     End Sub
 
@@ -225,10 +241,10 @@ Public Class LeapListener
                     zpos = CInt(Hand.PalmPosition.y)
                     Form1.Visible = True
                     Form1.xpos.Text = 0 - xpos
-                    ' The offset text is converted implicitly, so a non-numeric offset throws
-                    ' here. With the default -200, ypos 50 shows as 250.
-                    Form1.ypos.Text = ypos - Form1.TextBox1.Text
-                    Form1.zpos.Text = zpos - Form1.TextBox2.Text
+                    ' The offset text is converted implicitly; while it is no number (a box being
+                    ' retyped), the last position stays. With the default -200, ypos 50 shows as 250.
+                    If IsNumeric(Form1.TextBox1.Text) Then Form1.ypos.Text = ypos - Form1.TextBox1.Text
+                    If IsNumeric(Form1.TextBox2.Text) Then Form1.zpos.Text = zpos - Form1.TextBox2.Text
 
                 End If
             End If

@@ -75,6 +75,8 @@ Public Class FormTests
         Assert.Equal({"-10", "250", "50"}, {form.xpos.Text, form.ypos.Text, form.zpos.Text})
         Assert.True(form.GroupBox3.Visible)
         form.TextBox1.Text = "-100"
+        ' An emptied height offset, being retyped, leaves the height as it was.
+        form.TextBox2.Text = ""
         WaitFor(Function() form.Label1.Text = "Déconnecté")
         Assert.Equal({"250", "150"}, depths)
         Assert.Equal({"-10", "50"}, {form.xpos.Text, form.zpos.Text})
@@ -83,6 +85,12 @@ Public Class FormTests
     <Fact>
     Public Sub ConnecterSendsFramesToArduino()
         Dim form = Show("100000 10 150 -50" & vbLf)
+        ' A port that is not there: its error is shown, and Connecter can be pressed again.
+        WaitFor(Function() form.GroupBox3.Visible)
+        form.RichTextBox3.Text = "/dev/ttyUSB90"
+        form.Button2.PerformClick()
+        Assert.True(form.Button2.Enabled)
+        Assert.NotEqual("", form.Label5.Text)
         Connect(form, "/dev/ttyUSB91",
                 Sub(arduino)
                     Assert.False(form.Button2.Enabled)
@@ -90,6 +98,10 @@ Public Class FormTests
                     WaitFor(Function() line.IsCompleted)
                     Assert.Equal("x250z050", line.Result)
                     Assert.Equal("x250z050", form.Label5.Text)
+                    ' The board is unplugged: sending stops, and Connecter can be pressed again.
+                    Process.Start("kill", arduino.Id.ToString()).WaitForExit()
+                    WaitFor(Function() form.Button2.Enabled)
+                    Assert.NotEqual("x250z050", form.Label5.Text)
                 End Sub)
     End Sub
 
