@@ -18,7 +18,6 @@ Public Class FormTests
             File.WriteAllText(framesFile, frames)
         End If
         Environment.SetEnvironmentVariable("LEAP_FRAMES", framesFile)
-        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim form = Connecteur_LEAP.My.MyProject.Forms.Form1
         watch?.Invoke(form)
         form.Show()
