@@ -240,7 +240,7 @@ Public Class LeapListener
                     ypos = CInt(-Hand.PalmPosition.z)
                     zpos = CInt(Hand.PalmPosition.y)
                     Form1.Visible = True
-                    Form1.xpos.Text = 0 - xpos
+                    Form1.xpos.Text = -xpos
                     ' The offset text is converted implicitly; while it is no number (a box being
                     ' retyped), the last position stays. With the default -200, ypos 50 shows as 250.
                     If IsNumeric(Form1.TextBox1.Text) Then Form1.ypos.Text = ypos - Form1.TextBox1.Text
