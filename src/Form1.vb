@@ -135,12 +135,12 @@ Public Class Form1
 
 
         If Math.Abs(_zpos) < 10 Then
-            phrase2 = "00" & Math.Abs(_zpos * 1)
+            phrase2 = "00" & Math.Abs(_zpos)
         Else
-            If Math.Abs(_zpos * 1) < 100 Then
-                phrase2 = "0" & Math.Abs(_zpos * 1)
+            If Math.Abs(_zpos) < 100 Then
+                phrase2 = "0" & Math.Abs(_zpos)
             Else
-                phrase2 = Math.Abs(_zpos * 1)
+                phrase2 = Math.Abs(_zpos)
             End If
         End If
 
